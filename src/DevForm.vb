@@ -419,6 +419,7 @@ Partial Public Class DevForm
             FileClose(SaveFileNum)
             ReDim dat1(0)
             ReDim dat2(0)
+            Call EnableDisableCont(0)
             Exit Sub
         End If
 
