@@ -4,7 +4,7 @@ STUB = gcc -shared -fPIC -O2 -o $(1)/TUSK02AD.DLL stubs/TUSK02AD.c -lm
 test:
 	dotnet build tests
 	$(call STUB,tests/bin/Debug/net48)
-	xvfb-run -a dotnet test tests --no-build
+	xvfb-run -a -s -noreset dotnet test tests --no-build
 
 run:
 	dotnet build src
