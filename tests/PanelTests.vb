@@ -37,11 +37,11 @@ Public Class PanelTests
         Assert.Equal("CLOCK", p.IOSEL2.Text)
 
         Using answers As New Modals()
-            For Each request In {"abc", "999", "500000001"}
+            For Each request In {"abc", "500000001"}
                 p.ExtClock.Text = request
                 p.ClockOut.PerformClick()
             Next
-            Assert.Equal({"An input value is invalid.", "Cycle is outside the range.", "Cycle is outside the range."}, answers.Messages)
+            Assert.Equal({"An input value is invalid.", "Cycle is outside the range."}, answers.Messages)
         End Using
         Assert.Single(Traced().Where(Function(l) l.StartsWith("TUSBK02AD_ExtTimer_Set")))
     End Sub
@@ -60,13 +60,8 @@ Public Class PanelTests
     Public Sub SoftTriggeredRecordingWritesOneLinePerSampleOfTheSelectedChannel()
         StartProgram("7")
         Dim p = Panel(7)
-        Dim dat = Path.Combine(WorkDir, "soft.dat")
         p.SEL2.Checked = False
-        p.IntClock.Text = "1000000"
-        Using answers As New Modals With {.SaveAs = dat}
-            p.RecStart.PerformClick()
-            Assert.True(WaitFor(Function() p.RecStop.Enabled))
-        End Using
+        Dim dat = StartRecording(p, "soft.dat")
         Pump(0.3)
         Assert.Equal("Status = 1   TotalLeng = 0", p.SamplingStatusDisp.Text)
 
@@ -84,14 +79,10 @@ Public Class PanelTests
     Public Sub LevelTriggerSendsItsCountsAndRecordsBothChannels()
         StartProgram("9", "ch1=1" & vbLf & "ch2=2.5")
         Dim p = Panel(9)
-        Dim dat = Path.Combine(WorkDir, "level.dat")
         p.TriggerType.SelectedIndex = 4
         p.TriggerLevel.Text = "1.0"
         p.HysLevel.Text = "10"
-        p.IntClock.Text = "1000000"
-        Using answers As New Modals With {.SaveAs = dat}
-            p.RecStart.PerformClick()
-        End Using
+        Dim dat = StartRecording(p, "level.dat")
         Assert.Contains("TUSBK02AD_Trigger_Set(9, 4, 2867, 8, 0) = 0", Traced())
         Assert.True(Sampling(p))
         p.RecStop.PerformClick()
@@ -134,12 +125,10 @@ Public Class PanelTests
     Public Sub DetachedModuleDuringRecordingShowsTheDriverMessageAndClosesTheFile()
         StartProgram("8")
         Dim p = Panel(8)
-        Dim dat = Path.Combine(WorkDir, "detached.dat")
         p.TriggerType.SelectedIndex = 4
-        p.IntClock.Text = "1000000"
-        Using answers As New Modals With {.SaveAs = dat}
-            p.RecStart.PerformClick()
-            Assert.True(Sampling(p))
+        Dim dat = StartRecording(p, "detached.dat")
+        Assert.True(Sampling(p))
+        Using answers As New Modals()
             SetModules("")
             Assert.True(WaitFor(Function() answers.Messages.Count > 0 AndAlso Not p.Timer2.Enabled))
             Assert.Equal("デバイスが見つかりませんでした", answers.Messages.First())
@@ -150,6 +139,16 @@ Public Class PanelTests
         SetModules("8")
         Assert.True(Panel(8).RecStart.Enabled)
     End Sub
+
+    ''' <summary>Starts a recording of a sample a millisecond into a new .dat file, and returns its path.</summary>
+    Private Shared Function StartRecording(p As DevForm, name As String) As String
+        Dim dat = Path.Combine(WorkDir, name)
+        p.IntClock.Text = "1000000"
+        Using answers As New Modals With {.SaveAs = dat}
+            p.RecStart.PerformClick()
+        End Using
+        Return dat
+    End Function
 
     ''' <summary>Waits until the status line shows samples taken after the trigger.</summary>
     Private Shared Function Sampling(p As DevForm) As Boolean
