@@ -146,30 +146,28 @@ short TUSBK02AD_Chk(short id)
     return trace(check(id), "Chk(%d)", id);
 }
 
-short TUSBK02AD_DIO_Dir(short id, uint8_t b, uint8_t direction)
+/* sets D0 or D1's direction or output level; either ends D1's clock output */
+static short set_pin(short id, uint8_t b, uint8_t value, int is_level)
 {
     short rc = check(id);
-    if (!rc && (b > 1 || direction > 1))
+    if (!rc && (b > 1 || value > 1))
         rc = 8;
     if (!rc) {
-        mods[id].dir[b] = direction;
+        (is_level ? mods[id].level : mods[id].dir)[b] = value;
         if (b)
             mods[id].clocking = 0;
     }
-    return trace(rc, "DIO_Dir(%d, %d, %d)", id, b, direction);
+    return rc;
+}
+
+short TUSBK02AD_DIO_Dir(short id, uint8_t b, uint8_t direction)
+{
+    return trace(set_pin(id, b, direction, 0), "DIO_Dir(%d, %d, %d)", id, b, direction);
 }
 
 short TUSBK02AD_DIO_Out(short id, uint8_t b, uint8_t data)
 {
-    short rc = check(id);
-    if (!rc && (b > 1 || data > 1))
-        rc = 8;
-    if (!rc) {
-        mods[id].level[b] = data;
-        if (b)
-            mods[id].clocking = 0;
-    }
-    return trace(rc, "DIO_Out(%d, %d, %d)", id, b, data);
+    return trace(set_pin(id, b, data, 1), "DIO_Out(%d, %d, %d)", id, b, data);
 }
 
 short TUSBK02AD_DIO_In(short id, uint8_t *data)
