@@ -12,6 +12,7 @@ Public MustInherit Class Harness
     Protected Shared ReadOnly WorkDir As String = Path.Combine(Path.GetTempPath(), "k02ad-tests-" & Process.GetCurrentProcess().Id)
     Private Shared ReadOnly ModulesFile As String = Path.Combine(WorkDir, "modules.txt")
     Private Shared ReadOnly TraceFile As String = Path.Combine(WorkDir, "trace.txt")
+    Private Const DefaultInputs As String = "ch1=1.25 0.5" & vbLf & "ch2=-0.5"
 
     Shared Sub New()
         Directory.CreateDirectory(WorkDir)
@@ -19,7 +20,7 @@ Public MustInherit Class Harness
         Environment.SetEnvironmentVariable("K02AD_TRACE", TraceFile)
     End Sub
 
-    Protected Shared Sub SetModules(ids As String, Optional inputs As String = "ch1=1.25 0.5" & vbLf & "ch2=-0.5")
+    Protected Shared Sub SetModules(ids As String, Optional inputs As String = DefaultInputs)
         File.WriteAllText(ModulesFile, "ids=" & ids & vbLf & inputs & vbLf)
     End Sub
 
@@ -28,7 +29,7 @@ Public MustInherit Class Harness
     End Function
 
     ''' <summary>Shows the main window as the program starts it, with a fresh trace.</summary>
-    Protected Shared Function StartProgram(ids As String, Optional inputs As String = "ch1=1.25 0.5" & vbLf & "ch2=-0.5") As Form1
+    Protected Shared Function StartProgram(ids As String, Optional inputs As String = DefaultInputs) As Form1
         SetModules(ids, inputs)
         File.Delete(TraceFile)
         Dim main As New Form1()
