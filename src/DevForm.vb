@@ -52,6 +52,7 @@ Partial Public Class DevForm
         If (Timer2.Enabled = True) Then
             Timer2.Enabled = False
             Call TUSBK02AD_Ad_Stop(DevId)
+            FileClose(SaveFileNum)
         End If
         Timer1.Enabled = False
     End Sub

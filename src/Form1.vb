@@ -52,6 +52,10 @@ Public Class Form1
 
     'パネルの表示
     Private Sub OpenPanel(ByVal Id As Short)
+        ' A panel that was closed is disposed, so a new one takes its place.
+        If IdDevForm(Id).IsDisposed Then
+            IdDevForm(Id) = New DevForm()
+        End If
         IdDevForm(Id).SetId(Id)
         IdDevForm(Id).Show()
         DevStatus(Id) = True

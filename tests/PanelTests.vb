@@ -73,6 +73,15 @@ Public Class PanelTests
         Assert.Equal("TotalLeng = " & lines.Length, p.SamplingStatusDisp.Text)
         Assert.Equal(Enumerable.Range(0, lines.Length).Select(Function(i) If(i Mod 2 = 0, "3072,0", "2458,0")), lines)
         Assert.True(p.RecStart.Enabled)
+
+        dat = StartRecording(p, "closed.dat")
+        p.SoftTrigger.PerformClick()
+        Assert.True(Sampling(p))
+        p.Close()
+        Using closed As New FileStream(dat, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            Assert.True(closed.Length > 0)
+        End Using
+        Assert.NotNull(Panel(7))
     End Sub
 
     <Fact>
