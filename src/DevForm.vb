@@ -375,12 +375,21 @@ Partial Public Class DevForm
     Private Sub SingleSample_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SingleSample.Click
         Dim AD As Int16
         Dim Volt As Double
-        Call TUSBK02AD_Ad_Single(DevId, 0, AD)
+        Dim Status As Int16
+        Status = TUSBK02AD_Ad_Single(DevId, 0, AD)
+        If (Status <> 0) Then
+            Call TUSBK02AD_ErrorDisp(Status)
+            Exit Sub
+        End If
         ' Centres the reading on 2048. For example, 0 reads as -2.5 V, 2048 as 0 V and 4095 as
         ' about +2.499 V.
         Volt = (AD - 2048) / 2048 * 2.5
         AD_DATA_1.Text = Format(Volt, "0.000")
-        Call TUSBK02AD_Ad_Single(DevId, 1, AD)
+        Status = TUSBK02AD_Ad_Single(DevId, 1, AD)
+        If (Status <> 0) Then
+            Call TUSBK02AD_ErrorDisp(Status)
+            Exit Sub
+        End If
         Volt = (AD - 2048) / 2048 * 2.5
         AD_DATA_2.Text = Format(Volt, "0.000")
     End Sub
