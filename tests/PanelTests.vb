@@ -78,9 +78,7 @@ Public Class PanelTests
         p.SoftTrigger.PerformClick()
         Assert.True(Sampling(p))
         p.Close()
-        Using closed As New FileStream(dat, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
-            Assert.True(closed.Length > 0)
-        End Using
+        AssertClosedWithData(dat)
         Assert.NotNull(Panel(7))
     End Sub
 
@@ -142,9 +140,7 @@ Public Class PanelTests
             Assert.True(WaitFor(Function() answers.Messages.Count > 0 AndAlso Not p.Timer2.Enabled))
             Assert.Equal("デバイスが見つかりませんでした", answers.Messages.First())
         End Using
-        Using closed As New FileStream(dat, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
-            Assert.True(closed.Length > 0)
-        End Using
+        AssertClosedWithData(dat)
         SetModules("8")
         Assert.True(Panel(8).RecStart.Enabled)
     End Sub
@@ -158,6 +154,13 @@ Public Class PanelTests
         End Using
         Return dat
     End Function
+
+    ''' <summary>Asserts that no one holds the recording's file open and that it holds data.</summary>
+    Private Shared Sub AssertClosedWithData(dat As String)
+        Using closed As New FileStream(dat, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            Assert.True(closed.Length > 0)
+        End Using
+    End Sub
 
     ''' <summary>Waits until the status line shows samples taken after the trigger.</summary>
     Private Shared Function Sampling(p As DevForm) As Boolean
