@@ -1,4 +1,3 @@
-Imports System.Runtime.InteropServices.Marshal
 Partial Public Class DevForm
 
     Public Sub New()
@@ -19,7 +18,6 @@ Partial Public Class DevForm
         DevId = Id
         Me.Text = "ID = " & DevId & "  Panel"
         Dim Status As Int32
-        Dim TmpIOStatus(2) As Byte
 
         ' IOSEL2 is set from IOStatus(1) below, so this call is relied on to fill both elements.
         ' Setting each SelectedIndex fires its SelectedIndexChanged handler, which writes that
