@@ -420,7 +420,7 @@ Partial Public Class DevForm
 
         ' Timer2 is stopped first, so no further tick reads data or writes to the file after it is
         ' closed.
-        Timer2.Enabled = 0
+        Timer2.Enabled = False
         Status = TUSBK02AD_Ad_Stop(DevId)
         If (Status <> 0) Then
             Call TUSBK02AD_ErrorDisp(Status)
@@ -437,7 +437,7 @@ Partial Public Class DevForm
         Status = TUSBK02AD_Get_Data(DevId, dat1(0), dat2(0), ReqLeng)
         DataLeng = ReqLeng
         If (Status <> 0) Then
-            Timer2.Enabled = 0
+            Timer2.Enabled = False
             FileClose(SaveFileNum)
             ReDim dat1(0)
             ReDim dat2(0)
@@ -524,7 +524,7 @@ Partial Public Class DevForm
 
         Status = TUSBK02AD_Get_Status(DevId, SamplingState, DataLeng)
         If (Status <> 0) Then
-            Timer2.Enabled = 0
+            Timer2.Enabled = False
             Call TUSBK02AD_ErrorDisp(Status)
             ' Stops the device, flushes the remaining data and closes the file.
             Call RecStop_Click()
@@ -533,7 +533,7 @@ Partial Public Class DevForm
 
         Status = TUSBK02AD_Get_Data(DevId, dat1(0), dat2(0), DataLeng)
         If (Status <> 0) Then
-            Timer2.Enabled = 0
+            Timer2.Enabled = False
             Call TUSBK02AD_ErrorDisp(Status)
             Call RecStop_Click()
             Exit Sub
