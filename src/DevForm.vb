@@ -416,7 +416,7 @@ Partial Public Class DevForm
 
     Private Sub RecStop_Click()
         Dim Status As Int32
-        Dim Lengi, ReqLeng, DataLeng As Int64
+        Dim Lengi, ReqLeng As Int64
 
         ' Timer2 is stopped first, so no further tick reads data or writes to the file after it is
         ' closed.
@@ -435,7 +435,6 @@ Partial Public Class DevForm
         ' number of samples written below.
         ReqLeng = 2 ^ 21
         Status = TUSBK02AD_Get_Data(DevId, dat1(0), dat2(0), ReqLeng)
-        DataLeng = ReqLeng
         If (Status <> 0) Then
             Timer2.Enabled = False
             FileClose(SaveFileNum)
@@ -456,7 +455,7 @@ Partial Public Class DevForm
         ReDim dat2(0)
 
         ' The running total covers every tick plus this final fetch.
-        TotalLeng = TotalLeng + DataLeng
+        TotalLeng = TotalLeng + ReqLeng
         SamplingStatusDisp.Text = "TotalLeng = " & TotalLeng
 
         Call EnableDisableCont(0)
