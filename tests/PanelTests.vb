@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 4-8: a module's panel as the main window opens it. Each test takes a module id of its own,
+''' A module's panel as the main window opens it. Each test takes a module id of its own,
 ''' since the stand-in keeps a module's pins and inputs for the whole run.
 ''' </summary>
 Public Class PanelTests

@@ -1,4 +1,4 @@
-''' <summary>Jobs 1-3: the main window's start, its panels and its end.</summary>
+''' <summary>The main window's start, its panels and its end.</summary>
 Public Class ProgramTests
     Inherits Harness
 
